@@ -101,7 +101,7 @@ Module Clean
 					' Values use " :: " as the separator, so they never match the key format " :
 					' ".
 					If item1.Tolower.ToString = Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower.ToString Then
-						DeleteRegValue_with_permission(Registry_Key_Object1, Sub_key_Object1.ToString.ToLower)
+						DeleteRegValue_with_permission(Registry_Key_Object1, Sub_key_Object1)
 						success = 1
 						Exit For
 					End If
@@ -119,7 +119,7 @@ Module Clean
 					' This uses Contains, not equality, because the item text goes on after " :::
 					' " with the data itself.
 					If item1.Tolower.ToString.Contains(Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower.ToString & " ::: ") Then
-						DeleteValueData_with_permission(Registry_Key_Object1, Sub_key_Object1.ToString.ToLower)
+						DeleteValueData_with_permission(Registry_Key_Object1, Sub_key_Object1)
 						success = 1
 						Exit For
 					End If

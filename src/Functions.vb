@@ -383,8 +383,8 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
     End Sub
 
     Public Sub DeleteValueData_with_permission(ByVal fullRegistrypath As Microsoft.Win32.RegistryKey, ByVal valuename As String)
-        ' The registry's default value has an empty name.
-        If valuename = "(default)" Then
+        ' The registry's default value has an empty name. Find_Key_Root lists it as "(Default)".
+        If valuename.ToLower = "(default)" Then
             valuename = ""
         End If
 
