@@ -12,14 +12,13 @@ grep -q "updates-server\.example" /etc/hosts ||
 export ART_FTP_ROOT=${ART_FTP_ROOT:-$(mktemp -d)}
 /usr/bin/python3 "$here/ftp-server.py" "$ART_FTP_ROOT" 2>/dev/null &
 servers=$!
-if [ -z "$DISPLAY" ]; then
-  Xvfb :77 -screen 0 1024x768x24 -nolisten tcp 2>/dev/null &
-  servers="$servers $!"
-  export DISPLAY=:77
-fi
 trap 'kill $servers 2>/dev/null' EXIT
-for _ in $(seq 50); do
-  (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null && [ -e /tmp/.X11-unix/X${DISPLAY#:} ] && break
-  sleep 0.2
-done
+if [ -z "$DISPLAY" ]; then
+  display=$(mktemp)
+  Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>"$display" 2>/dev/null &
+  servers="$servers $!"
+  for _ in $(seq 100); do [ -s "$display" ] && break; sleep 0.1; done
+  export DISPLAY=:$(cat "$display")
+fi
+for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null && break; sleep 0.1; done
 "$@"
