@@ -12,7 +12,7 @@ grep -q "updates-server\.example" /etc/hosts ||
 export ART_FTP_ROOT=${ART_FTP_ROOT:-$(mktemp -d)}
 /usr/bin/python3 "$here/ftp-server.py" "$ART_FTP_ROOT" 2>/dev/null &
 servers=$!
-trap 'kill $servers 2>/dev/null' EXIT
+trap 'kill $servers 2>/dev/null; wait' EXIT
 if [ -z "$DISPLAY" ]; then
   display=$(mktemp)
   Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>"$display" 2>/dev/null &
