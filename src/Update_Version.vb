@@ -300,6 +300,7 @@ Module Update_Version
         db_for_task_scheduler_name.Clear()
         db_for_addons_name.Clear()
         db_for_startup_name.Clear()
+        db_for_uninstall_name.Clear()
         DBU_count = 0
         DBL_count = 0
     End Sub
