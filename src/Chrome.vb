@@ -39,7 +39,9 @@ Module Chrome
 			Dim myProcesses() As Process
 			myProcesses = Process.GetProcessesByName("chrome")
 			' Chrome is closed so that its profile files can be moved.
-			Array.ForEach(myProcesses, Sub(p As Process) p.Kill())
+			For Each p As Process In myProcesses
+				Try : p.Kill() : Catch ex As Exception : End Try
+			Next
 		Catch ex As Exception
 
 		End Try
@@ -87,13 +89,15 @@ Module Chrome
 		killprocess()
 		If My.Computer.FileSystem.DirectoryExists(Backup_Directory_Path & "\Google Chrome\Default") = True Then
 			Try
-				Copy_folder_Start(Backup_Directory_Path & "\Google Chrome\Default", GoogleChrome_Profile_Path)
+				My.Computer.FileSystem.CopyDirectory(Backup_Directory_Path & "\Google Chrome\Default", GoogleChrome_Profile_Path, True)
 				Form1.ProgressBar1.Value = 100
 				MsgBox("Google chrome undo process has successsfully finished")
 				Form1.ProgressBar1.Value = 0
 			Catch ex As Exception
-				Form1.ProgressBar1.Value = 100
-				Form1.ProgressBar1.Value = 100
+				Form1.ProgressBar1.Value = 0
+				Form1.Label1.Text = "Undo Failed"
+				MsgBox("Google chrome undo process has failed: " & ex.Message)
+				Exit Sub
 			End Try
 		Else
 			MsgBox("Google chrome backup not found")

@@ -44,7 +44,9 @@ Module Firefox
     Private Sub killprocess() ' This sub routine is used to Kill process of Firefox.
         Try
             Dim process() = Diagnostics.Process.GetProcessesByName("Firefox")
-            Array.ForEach(process, Sub(p) p.Kill())
+            For Each p As Diagnostics.Process In process
+                Try : p.Kill() : Catch ex As Exception : End Try
+            Next
         Catch ex As Exception
         End Try
         ' Waits so the closed processes can release their profile files.
@@ -97,8 +99,8 @@ Module Firefox
             For Each Find In filefounddirpath
                 Firefox_Profile_Path = Find
                 ' The backup is taken before the rename, while the file still has its original
-                ' name.
-                Backup_file_start(oldfilename, Firefox_Profile_Path, Backup_Directory_Path & "\Mozilla Firefox")
+                ' name, into a folder named after the profile, so that each profile gets its own back.
+                Backup_file_start(oldfilename, Firefox_Profile_Path, Backup_Directory_Path & "\Mozilla Firefox\" & Path.GetFileName(Find))
                 RenameStart(Firefox_Profile_Path & "\", oldfilename, Newfilename)
 
             Next
@@ -149,14 +151,15 @@ Module Firefox
         ' Profiles are found by prefs.js.old, so only profiles that were reset get restored.
         Add_a_single_string_to_list(Newfilename, templist1)
         GetFiles.main(templist1, path1, 1)
+        Dim restore_failed As Boolean = False
 
         For Each Find In filefounddirpath
             Firefox_Profile_Path = Find
             Try
-                Copy_file_Start(Backup_Directory_Path & "\Mozilla Firefox\" & oldfilename, Firefox_Profile_Path & "\" & oldfilename) ' Copy back original file to original position 
+                My.Computer.FileSystem.CopyFile(Backup_Directory_Path & "\Mozilla Firefox\" & Path.GetFileName(Find) & "\" & oldfilename, Firefox_Profile_Path & "\" & oldfilename, True) ' Copy back original file to original position 
 
             Catch ex As Exception
-
+                restore_failed = True
             End Try
 
             ' A separate Try lets this copy run even when the prefs.js copy fails.
@@ -169,7 +172,7 @@ Module Firefox
 
         Next
         Form1.ProgressBar1.Value = 100
-        Form1.Label1.Text = "Undo Done."
+        Form1.Label1.Text = If(restore_failed, "Undo Failed.", "Undo Done.")
 
 
     End Sub

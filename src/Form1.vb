@@ -9,8 +9,8 @@ Public Class Form1
 
     Private Sub Form1_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
-        ' DoWork sets Repair.Enabled from the worker thread, so this turns off the cross-thread
-        ' check that would otherwise throw InvalidOperationException when run under a debugger.
+        ' This turns off the cross-thread check, which would otherwise throw
+        ' InvalidOperationException under a debugger when a control is changed from a worker thread.
         Me.CheckForIllegalCrossThreadCalls = False
 
         ' Setting TopMost on and then off brings the window to the front without keeping it above
@@ -28,10 +28,6 @@ Public Class Form1
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-
-        ' The button stays disabled for the whole scan because RunWorkerAsync on a busy worker
-        ' throws InvalidOperationException. RunWorkerCompleted enables it again.
-        Repair.Enabled = False
 
         BackgroundWorker1.ReportProgress(7, "Initializing")
         Update_Version.main()
@@ -76,6 +72,13 @@ Public Class Form1
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+
+        ' A scan step that threw leaves the results unfinished, so none are shown.
+        If e.Error IsNot Nothing Then
+            MsgBox("The scan has failed: " & e.Error.Message, MsgBoxStyle.SystemModal)
+            Repair.Enabled = True
+            Exit Sub
+        End If
 
         ' This runs on the UI thread after DoWork ends. Each result list feeds its own
         ' CheckedListBox, with items checked by default. Each item is counted and logged with the
@@ -152,6 +155,9 @@ Public Class Form1
     Private Sub Repair_Click(sender As Object, e As EventArgs) Handles Repair.Click
         ' This button is labelled "Scan" even though it is named Repair.
         Startup.scan_start_status = 1
+        ' The button stays disabled for the whole scan because RunWorkerAsync on a busy worker
+        ' throws InvalidOperationException. RunWorkerCompleted enables it again.
+        Repair.Enabled = False
         BackgroundWorker1.RunWorkerAsync()
     End Sub
 

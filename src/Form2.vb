@@ -41,7 +41,11 @@ Public Class Form2
 
         End Try
 
-        MsgBox("The repair has been Finished Successfully.", MsgBoxStyle.SystemModal)
+        If e.Error IsNot Nothing Then
+            MsgBox("The repair has failed: " & e.Error.Message, MsgBoxStyle.SystemModal)
+        Else
+            MsgBox("The repair has been Finished Successfully.", MsgBoxStyle.SystemModal)
+        End If
 
     End Sub
 End Class

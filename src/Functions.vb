@@ -137,8 +137,8 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
     End Sub
 
     ''' <summary>
-    ''' Before deleting, ends processes named after any path segment containing ".exe". Example:
-    ''' "C:\a\foo.exe" kills processes containing "foo". Whatever happens, the result is logged by
+    ''' Before deleting, ends the processes named after any path segment containing ".exe". Example:
+    ''' "C:\a\foo.exe" ends the processes named "foo". Whatever happens, the result is logged by
     ''' whether the file still exists afterwards, so a file that never existed is logged as deleted.
     ''' </summary>
     Public Sub deletefile_with_Permission(ByVal fullfilename As String)
@@ -154,7 +154,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
                 Dim i As Integer
                 For i = 0 To st12.Length - 1
                     Dim st123 As String = st12(i)
-                    Kill_Processes.Kill_Process_If_Contains(st123.ToLower)
+                    killprocess(st123, "0")
                     ' Only the text before the first ".exe" in the segment is used.
                     Exit For
                 Next
@@ -295,7 +295,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         End Try
         Try
             If My.Computer.FileSystem.DirectoryExists(fullfolderpath) Then
-                My.Computer.FileSystem.DeleteDirectory(fullfolderpath, FileIO.DeleteDirectoryOption.DeleteAllContents, vbTrue)
+                My.Computer.FileSystem.DeleteDirectory(fullfolderpath, FileIO.DeleteDirectoryOption.DeleteAllContents)
             End If
         Catch ex As Exception
         End Try
@@ -582,7 +582,9 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
             Dim processes() As Process
             processes = System.Diagnostics.Process.GetProcessesByName(processname)
 
-            Array.ForEach(processes, Sub(p) p.Kill())
+            For Each p As Process In processes
+                Try : p.Kill() : Catch ex As Exception : End Try
+            Next
         Catch exp As Exception
         End Try
         Delay(timetoDelay)

@@ -110,8 +110,11 @@ Module GetRegistry
                         regKey = My.Computer.Registry.Users
                     ElseIf word.ToLower.IndexOf(text.ToLower) > -1 _
                         AndAlso counter = (splitwords.Count - 1) Then
-                        ' The parent key is opened read-only.
-                        regKey = regKey.OpenSubKey(parent_path)
+                        ' The parent key is opened read-only. A key right under a hive has the hive
+                        ' itself as its parent.
+                        If parent_path IsNot Nothing Then
+                            regKey = regKey.OpenSubKey(parent_path)
+                        End If
                         found_regkey_path.Add(regKey)
                         found_regkey_name.Add(word)
                         regKey = Nothing

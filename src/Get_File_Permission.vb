@@ -42,7 +42,7 @@ Module Get_File_Permission
         End Try
 
 
-        ' Shell starts each command without waiting, so these commands can run at the same time;
+        ' Shell waits for each command to end, so ownership is taken before the grants are made;
         ' takeown with /A makes the Administrators group the owner.
         Try
 
@@ -50,10 +50,10 @@ Module Get_File_Permission
             '7. Apply Permission
             '//kesalahan anda apabila menuliskan "takeown /f " di mana ruang selepas f bukan suatu kesalahan
             '//-----------------------------------------------------------------
-            Shell("takeown /f " & this_item_path & " /A", AppWinStyle.Hide)
-            Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide)
-            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide) '// NEW
-            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide) '// NEW
+            Shell("takeown /f " & this_item_path & " /A", AppWinStyle.Hide, True)
+            Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide, True)
+            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True) '// NEW
+            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide, True) '// NEW
         Catch ex As Exception
         End Try
 
@@ -62,10 +62,10 @@ Module Get_File_Permission
         Try
             '//-----------------------------------------------------------------
             '8. Apply Permission
-            Shell("subinacl.exe /file " & this_item_path & " /setowner=administrators", AppWinStyle.Hide)
-            Shell("subinacl.exe /file " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide)
-            Shell("subinacl.exe /file " & this_item_path & " /grant=system=f", AppWinStyle.Hide) '// NEW
-            Shell("subinacl.exe /file " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide) '// NEW
+            Shell("subinacl.exe /file " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /file " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /file " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True) '// NEW
+            Shell("subinacl.exe /file " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide, True) '// NEW
             '//-----------------------------------------------------------------
         Catch ex As Exception
         End Try

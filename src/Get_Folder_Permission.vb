@@ -42,10 +42,10 @@ Module Get_Folder_Permission
         Try
             '//-----------------------------------------------------------------
             '6. Apply Permission
-            Shell("takeown /F " & this_item_path & " /A /R /D Y", AppWinStyle.Hide)
-            Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide)
-            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide) '// NEW
-            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide)
+            Shell("takeown /F " & this_item_path & " /A /R /D Y", AppWinStyle.Hide, True)
+            Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide, True)
+            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True) '// NEW
+            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide, True)
         Catch ex As Exception
         End Try
 
@@ -54,10 +54,10 @@ Module Get_Folder_Permission
         Try
             '//-----------------------------------------------------------------
             '7. Apply Permission
-            Shell("subinacl.exe /subdirectories " & this_item_path & " /setowner=administrators", AppWinStyle.Hide)
-            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide)
-            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=system=f", AppWinStyle.Hide)
-            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide)
+            Shell("subinacl.exe /subdirectories " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide, True)
 
             '//-----------------------------------------------------------------
         Catch ex As Exception

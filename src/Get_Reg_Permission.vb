@@ -13,10 +13,10 @@ Module Get_Reg_Permission
 
             '//-----------------------------------------------------------------
             '7. Apply Permission
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=system=f", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide, True)
 
             '//-----------------------------------------------------------------
             '//wait a litte
@@ -38,12 +38,12 @@ Module Get_Reg_Permission
 
             '//-----------------------------------------------------------------
             '7. Apply Permission
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=r", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=users=r", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=system=r", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=everyone=r", AppWinStyle.Hide)
-            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=" & Environment.UserName & "=r", AppWinStyle.Hide)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=r", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=users=r", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=system=r", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=everyone=r", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=" & Environment.UserName & "=r", AppWinStyle.Hide, True)
 
             '//-----------------------------------------------------------------
 

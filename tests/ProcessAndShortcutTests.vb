@@ -16,13 +16,21 @@ Public Class ProcessAndShortcutTests
     Public Sub Kill_All_Processes_ends_the_adware_and_spares_the_rest()
         Dim adware As Process = Start_a_copy_of_sleep("TROVI-sleep")
         Dim other As Process = Start_a_copy_of_sleep("plain-sleep")
+        Dim running_file As Process = Start_a_copy_of_sleep("plain")
         Try
             Kill_Processes.Kill_All_Processes()
             Assert.True(adware.WaitForExit(10000))
             Assert.False(other.WaitForExit(1000))
+
+            ' Deleting a file ends the process of that file, not every process whose name holds it.
+            FakeWindows.Plant(FakeWindows.Under("Program Files/Trovi/plain.exe"))
+            Functions.deletefile_with_Permission(FakeWindows.Drive & "\Program Files\Trovi\plain.exe")
+            Assert.True(running_file.WaitForExit(10000))
+            Assert.False(other.WaitForExit(1000))
         Finally
-            If Not adware.HasExited Then adware.Kill()
-            If Not other.HasExited Then other.Kill()
+            For Each started As Process In {adware, other, running_file}
+                If Not started.HasExited Then started.Kill()
+            Next
         End Try
     End Sub
 

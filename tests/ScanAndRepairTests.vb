@@ -73,7 +73,7 @@ Public Class ScanAndRepairTests
         Assert.False(File.Exists(hosts))
         Assert.True(File.Exists(hosts & ".old"))
         Dim quarantine As String = FakeWindows.Under("Program Files/Adware-Removal-Tool/Quarantine")
-        Assert.Equal(FakeWindows.BrowserSettings, File.ReadAllText(Path.Combine(quarantine, "Mozilla Firefox/prefs.js")))
+        Assert.Equal(FakeWindows.BrowserSettings, File.ReadAllText(Path.Combine(quarantine, "Mozilla Firefox/abcd.default/prefs.js")))
         Assert.Equal(FakeWindows.BrowserSettings, File.ReadAllText(Path.Combine(quarantine, "Google Chrome/Default/Preferences")))
         Assert.False(File.Exists(FakeWindows.FirefoxPrefs))
         Assert.True(File.Exists(FakeWindows.FirefoxPrefs & ".old"))
