@@ -23,7 +23,7 @@ Partial Class Form1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
-        Me.Repair = New System.Windows.Forms.Button()
+        Me.Scan = New System.Windows.Forms.Button()
         Me.Cancel = New System.Windows.Forms.Button()
         Me.Feedback = New System.Windows.Forms.Button()
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
@@ -31,13 +31,13 @@ Partial Class Form1
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.File = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UndoRepairToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoGoogleChromeRepairToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoMozillaFirefoxRepairToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UndoRepairToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutAuthorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SearchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SendAdwareRemovalRequestToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Donateus = New System.Windows.Forms.Button()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
@@ -48,12 +48,12 @@ Partial Class Form1
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
         Me.MenuStrip2 = New System.Windows.Forms.MenuStrip()
-        Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutUsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoRepairToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoGoogleChromeRepairToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoMozillaFirefoxRepairToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExitToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SendReportsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SendRemovalRequestToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
@@ -65,14 +65,14 @@ Partial Class Form1
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'Repair
+        'Scan
         '
-        Me.Repair.Location = New System.Drawing.Point(17, 24)
-        Me.Repair.Name = "Repair"
-        Me.Repair.Size = New System.Drawing.Size(100, 41)
-        Me.Repair.TabIndex = 0
-        Me.Repair.Text = "Scan"
-        Me.Repair.UseVisualStyleBackColor = True
+        Me.Scan.Location = New System.Drawing.Point(17, 24)
+        Me.Scan.Name = "Scan"
+        Me.Scan.Size = New System.Drawing.Size(100, 41)
+        Me.Scan.TabIndex = 0
+        Me.Scan.Text = "Scan"
+        Me.Scan.UseVisualStyleBackColor = True
         '
         'Cancel
         '
@@ -133,18 +133,18 @@ Partial Class Form1
         '
         'File
         '
-        Me.File.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitToolStripMenuItem, Me.UndoRepairToolStripMenuItem})
+        Me.File.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoRepairToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.File.Name = "File"
         Me.File.Size = New System.Drawing.Size(37, 20)
         Me.File.Text = "File"
         '
-        'ExitToolStripMenuItem
+        'UndoRepairToolStripMenuItem
         '
-        Me.ExitToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoGoogleChromeRepairToolStripMenuItem, Me.UndoMozillaFirefoxRepairToolStripMenuItem})
-        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
-        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
-        Me.ExitToolStripMenuItem.Text = "Undo Repair"
-        Me.ExitToolStripMenuItem.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.UndoRepairToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoGoogleChromeRepairToolStripMenuItem, Me.UndoMozillaFirefoxRepairToolStripMenuItem})
+        Me.UndoRepairToolStripMenuItem.Name = "UndoRepairToolStripMenuItem"
+        Me.UndoRepairToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
+        Me.UndoRepairToolStripMenuItem.Text = "Undo Repair"
+        Me.UndoRepairToolStripMenuItem.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'UndoGoogleChromeRepairToolStripMenuItem
         '
@@ -158,16 +158,16 @@ Partial Class Form1
         Me.UndoMozillaFirefoxRepairToolStripMenuItem.Size = New System.Drawing.Size(226, 22)
         Me.UndoMozillaFirefoxRepairToolStripMenuItem.Text = "Undo Mozilla Firefox Repair"
         '
-        'UndoRepairToolStripMenuItem
+        'ExitToolStripMenuItem
         '
-        Me.UndoRepairToolStripMenuItem.Name = "UndoRepairToolStripMenuItem"
-        Me.UndoRepairToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
-        Me.UndoRepairToolStripMenuItem.Text = "Exit"
-        Me.UndoRepairToolStripMenuItem.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
+        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(139, 22)
+        Me.ExitToolStripMenuItem.Text = "Exit"
+        Me.ExitToolStripMenuItem.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ToolStripMenuItem1
         '
-        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutAuthorToolStripMenuItem, Me.SearchToolStripMenuItem})
+        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutAuthorToolStripMenuItem, Me.SendAdwareRemovalRequestToolStripMenuItem})
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
         Me.ToolStripMenuItem1.Size = New System.Drawing.Size(67, 20)
         Me.ToolStripMenuItem1.Text = "About us"
@@ -178,16 +178,16 @@ Partial Class Form1
         Me.AboutAuthorToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
         Me.AboutAuthorToolStripMenuItem.Text = "About Author"
         '
-        'SearchToolStripMenuItem
+        'SendAdwareRemovalRequestToolStripMenuItem
         '
-        Me.SearchToolStripMenuItem.Name = "SearchToolStripMenuItem"
-        Me.SearchToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
-        Me.SearchToolStripMenuItem.Text = "Send Adware Removal Request"
+        Me.SendAdwareRemovalRequestToolStripMenuItem.Name = "SendAdwareRemovalRequestToolStripMenuItem"
+        Me.SendAdwareRemovalRequestToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
+        Me.SendAdwareRemovalRequestToolStripMenuItem.Text = "Send Adware Removal Request"
         '
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.Donateus)
-        Me.GroupBox1.Controls.Add(Me.Repair)
+        Me.GroupBox1.Controls.Add(Me.Scan)
         Me.GroupBox1.Controls.Add(Me.Cancel)
         Me.GroupBox1.Controls.Add(Me.Feedback)
         Me.GroupBox1.Location = New System.Drawing.Point(12, 265)
@@ -291,19 +291,19 @@ Partial Class Form1
         'MenuStrip2
         '
         Me.MenuStrip2.Dock = System.Windows.Forms.DockStyle.None
-        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsToolStripMenuItem})
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OptionsToolStripMenuItem})
         Me.MenuStrip2.Location = New System.Drawing.Point(-2, 0)
         Me.MenuStrip2.Name = "MenuStrip2"
         Me.MenuStrip2.Size = New System.Drawing.Size(69, 24)
         Me.MenuStrip2.TabIndex = 26
         Me.MenuStrip2.Text = "MenuStrip2"
         '
-        'ToolsToolStripMenuItem
+        'OptionsToolStripMenuItem
         '
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutUsToolStripMenuItem, Me.UndoRepairToolStripMenuItem1, Me.ExitToolStripMenuItem1, Me.ExitToolStripMenuItem2})
-        Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
-        Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(61, 20)
-        Me.ToolsToolStripMenuItem.Text = "Options"
+        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutUsToolStripMenuItem, Me.UndoRepairToolStripMenuItem1, Me.SendReportsToolStripMenuItem, Me.ExitToolStripMenuItem2})
+        Me.OptionsToolStripMenuItem.Name = "OptionsToolStripMenuItem"
+        Me.OptionsToolStripMenuItem.Size = New System.Drawing.Size(61, 20)
+        Me.OptionsToolStripMenuItem.Text = "Options"
         '
         'AboutUsToolStripMenuItem
         '
@@ -330,12 +330,12 @@ Partial Class Form1
         Me.UndoMozillaFirefoxRepairToolStripMenuItem1.Size = New System.Drawing.Size(226, 22)
         Me.UndoMozillaFirefoxRepairToolStripMenuItem1.Text = "Undo Mozilla Firefox Repair"
         '
-        'ExitToolStripMenuItem1
+        'SendReportsToolStripMenuItem
         '
-        Me.ExitToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SendRemovalRequestToolStripMenuItem})
-        Me.ExitToolStripMenuItem1.Name = "ExitToolStripMenuItem1"
-        Me.ExitToolStripMenuItem1.Size = New System.Drawing.Size(147, 22)
-        Me.ExitToolStripMenuItem1.Text = "Send Reports"
+        Me.SendReportsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SendRemovalRequestToolStripMenuItem})
+        Me.SendReportsToolStripMenuItem.Name = "SendReportsToolStripMenuItem"
+        Me.SendReportsToolStripMenuItem.Size = New System.Drawing.Size(147, 22)
+        Me.SendReportsToolStripMenuItem.Text = "Send Reports"
         '
         'SendRemovalRequestToolStripMenuItem
         '
@@ -387,7 +387,7 @@ Partial Class Form1
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Repair As System.Windows.Forms.Button
+    Friend WithEvents Scan As System.Windows.Forms.Button
     Friend WithEvents Cancel As System.Windows.Forms.Button
     Friend WithEvents Feedback As System.Windows.Forms.Button
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
@@ -395,8 +395,8 @@ Partial Class Form1
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents File As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoRepairToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutAuthorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
@@ -409,16 +409,16 @@ Partial Class Form1
     Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Donateus As System.Windows.Forms.Button
-    Friend WithEvents SearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendAdwareRemovalRequestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoGoogleChromeRepairToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoMozillaFirefoxRepairToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
-    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutUsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoRepairToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoGoogleChromeRepairToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoMozillaFirefoxRepairToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SendRemovalRequestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -20,10 +20,7 @@ Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' The designer gives this item the text "Exit", so closing the form is what it is meant to do.
-    ''' </summary>
-    Private Sub UndoRepairToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoRepairToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -76,7 +73,7 @@ Public Class Form1
         ' A scan step that threw leaves the results unfinished, so none are shown.
         If e.Error IsNot Nothing Then
             MsgBox("The scan has failed: " & e.Error.Message, MsgBoxStyle.SystemModal)
-            Repair.Enabled = True
+            Scan.Enabled = True
             Exit Sub
         End If
 
@@ -133,7 +130,7 @@ Public Class Form1
 
         form2.Activate()
 
-        Repair.Enabled = True
+        Scan.Enabled = True
 
         form2.Show()
 
@@ -152,12 +149,11 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Repair_Click(sender As Object, e As EventArgs) Handles Repair.Click
-        ' This button is labelled "Scan" even though it is named Repair.
+    Private Sub Scan_Click(sender As Object, e As EventArgs) Handles Scan.Click
         Startup.scan_start_status = 1
         ' The button stays disabled for the whole scan because RunWorkerAsync on a busy worker
         ' throws InvalidOperationException. RunWorkerCompleted enables it again.
-        Repair.Enabled = False
+        Scan.Enabled = False
         BackgroundWorker1.RunWorkerAsync()
     End Sub
 

@@ -23,7 +23,7 @@ Public Class ScanAndRepairTests
         FakeWindows.AnswerMessageBoxes(DialogResult.OK)
         FakeWindows.Forms.Form2 = Nothing
         FakeWindows.Forms.Form1.Show()
-        FakeWindows.Forms.Form1.Repair.PerformClick()
+        FakeWindows.Forms.Form1.Scan.PerformClick()
         FakeWindows.WaitFor(Function() FakeWindows.Forms.Form2.Visible)
         Return FakeWindows.Forms.Form2
     End Function
