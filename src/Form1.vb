@@ -81,34 +81,34 @@ Public Class Form1
         ' CheckedListBox, with items checked by default. Each item is counted and logged with the
         ' kind that matches its list: File, Folder, RegistryKey, Registry-Value,
         ' Registry-Value-Data.
-        For Each checkbox_list_1 As String In Startup.checkbox_list_1
-            form2.CheckedListBox1.Items.Add(checkbox_list_1, True)
+        For Each item As String In Startup.checkbox_list_1
+            form2.CheckedListBox1.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - File - " & checkbox_list_1.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - File - " & item.ToString)
         Next
 
-        For Each checkbox_list_2 As String In Startup.checkbox_list_2
-            form2.CheckedListBox2.Items.Add(checkbox_list_2, True)
+        For Each item As String In Startup.checkbox_list_2
+            form2.CheckedListBox2.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Folder - " & checkbox_list_2.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Folder - " & item.ToString)
         Next
 
-        For Each checkbox_list_3 As String In Startup.checkbox_list_3
-            form2.CheckedListBox3.Items.Add(checkbox_list_3, True)
+        For Each item As String In Startup.checkbox_list_3
+            form2.CheckedListBox3.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - RegistryKey - " & checkbox_list_3.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - RegistryKey - " & item.ToString)
         Next
 
-        For Each checkbox_list_4 As String In Startup.checkbox_list_4
-            form2.CheckedListBox4.Items.Add(checkbox_list_4, True)
+        For Each item As String In Startup.checkbox_list_4
+            form2.CheckedListBox4.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value - " & checkbox_list_4.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value - " & item.ToString)
         Next
 
-        For Each checkbox_list_5 As String In Startup.checkbox_list_5
-            form2.CheckedListBox5.Items.Add(checkbox_list_5, True)
+        For Each item As String In Startup.checkbox_list_5
+            form2.CheckedListBox5.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value-Data - " & checkbox_list_5.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value-Data - " & item.ToString)
         Next
 
         ' A failure while writing or uploading the report is swallowed, so the results are still

@@ -146,15 +146,15 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
             set_folder_attrib(fullfilename)
             
         End If
-        Dim st As String
-        Dim st1() As String = Split(fullfilename, "\")
-        For Each st In st1
-            If st.ToLower.Contains(".exe") Then
-                Dim st12() As String = Split(st.ToLower, ".exe")
+        Dim segment As String
+        Dim segments() As String = Split(fullfilename, "\")
+        For Each segment In segments
+            If segment.ToLower.Contains(".exe") Then
+                Dim exe_parts() As String = Split(segment.ToLower, ".exe")
                 Dim i As Integer
-                For i = 0 To st12.Length - 1
-                    Dim st123 As String = st12(i)
-                    killprocess(st123, "0")
+                For i = 0 To exe_parts.Length - 1
+                    Dim process_name As String = exe_parts(i)
+                    killprocess(process_name, "0")
                     ' Only the text before the first ".exe" in the segment is used.
                     Exit For
                 Next
@@ -458,9 +458,9 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
     ''' <summary>
     ''' The second argument is used as the destination file path and overwrites any existing file.
     ''' </summary>
-    Public Sub copystart(ByVal soruce_fullpath As String, ByVal destiation_dir As String)
+    Public Sub copystart(ByVal source_fullpath As String, ByVal destination_fullpath As String)
         Try
-            My.Computer.FileSystem.CopyFile(soruce_fullpath, destiation_dir, True)
+            My.Computer.FileSystem.CopyFile(source_fullpath, destination_fullpath, True)
         Catch ex As Exception
         End Try
     End Sub
@@ -684,9 +684,9 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         End Try
     End Sub
 
-    Public Sub Copy_folder_Start(ByVal soruce_path As String, ByVal destiation_path As String)
+    Public Sub Copy_folder_Start(ByVal source_path As String, ByVal destination_path As String)
         Try
-            My.Computer.FileSystem.CopyDirectory(soruce_path, destiation_path, True)
+            My.Computer.FileSystem.CopyDirectory(source_path, destination_path, True)
         Catch ex As Exception
         End Try
     End Sub
@@ -707,9 +707,9 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         End Try
     End Sub
 
-    Public Sub Copy_file_Start(ByVal soruce_fullpath As String, ByVal destiation_fullpath As String)
+    Public Sub Copy_file_Start(ByVal source_fullpath As String, ByVal destination_fullpath As String)
         Try
-            My.Computer.FileSystem.CopyFile(soruce_fullpath, destiation_fullpath, True)
+            My.Computer.FileSystem.CopyFile(source_fullpath, destination_fullpath, True)
         Catch ex As Exception
         End Try
     End Sub

@@ -12,9 +12,9 @@ Module GetFiles
     Public filefoundName As New List(Of String)
     Public filefoundlength As New List(Of String)
 
-    Sub main(ByVal Txt_File_Name As List(Of String), ByVal dirpath As String, ByVal SubDir As Integer)
+    Sub main(ByVal search_terms As List(Of String), ByVal dirpath As String, ByVal SubDir As Integer)
         clear()
-        Transfer_a_list_to_another_variable(Txt_File_Name, Startup.textall)
+        Transfer_a_list_to_another_variable(search_terms, Startup.textall)
         Transfer_a_list_to_another_variable(Update_Version.db_for_exception, Startup.Exception_all)
         ' When a custom search is set, its file pattern joins the search list.
         If Startup.Custom_Find = Nothing Then
@@ -22,10 +22,10 @@ Module GetFiles
             Startup.textall.Add(Startup.Custom_Find_for_files)
         End If
         ' The starting folder is searched here because getDirs only visits its child folders.
-        For Each txtbox As String In Startup.textall
-            searchfile(txtbox, dirpath)
+        For Each term As String In Startup.textall
+            searchfile(term, dirpath)
         Next
-        get1(dirpath, SubDir)
+        getDirs_if_listable(dirpath, SubDir)
         Update_Status_Bar("")
     End Sub
 
@@ -43,7 +43,7 @@ Module GetFiles
     ''' This only checks that dirpath can be listed. If GetDirectories throws, such as on a missing
     ''' path or denied access, the whole walk is skipped.
     ''' </summary>
-    Private Sub get1(ByVal dirpath As String, ByVal SubDir As Integer)
+    Private Sub getDirs_if_listable(ByVal dirpath As String, ByVal SubDir As Integer)
         Dim value As Integer = 0
         Try
             For Each folder As String In Directory.GetDirectories(dirpath)
@@ -77,10 +77,10 @@ Module GetFiles
                     If Startup.pass = 1 Then
                         Startup.pass = 0
                     Else
-                        For Each txtbox As String In Startup.textall
-                            If txtbox Is Nothing Then
+                        For Each term As String In Startup.textall
+                            If term Is Nothing Then
                             Else
-                                searchfile(txtbox, folder)
+                                searchfile(term, folder)
                             End If
                         Next
                         Update_Status_Bar(folder)
@@ -102,11 +102,11 @@ Module GetFiles
         End If
     End Sub
 
-    Private Sub searchfile(ByVal filename2 As String, ByVal dirinfo2 As String)
+    Private Sub searchfile(ByVal pattern As String, ByVal dirpath As String)
         Try
-            Dim di As New DirectoryInfo(dirinfo2)
+            Dim di As New DirectoryInfo(dirpath)
             ' Each entry is used as a GetFiles search pattern, so wildcards such as "*.exe" apply.
-            files = di.GetFiles(filename2.ToLower)
+            files = di.GetFiles(pattern.ToLower)
             For Each file As FileInfo In files
                 filefoundfullname.Add(file.FullName)
                 filefounddirpath.Add(file.DirectoryName)

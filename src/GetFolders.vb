@@ -18,9 +18,9 @@ Module GetFolders
     Public dirfounddirpath As New List(Of String)
     Public dirfoundName As New List(Of String)
 
-    Sub main(ByVal Txt_File_Name As List(Of String), ByVal mainpath As String, ByVal SubDir As Integer)
+    Sub main(ByVal search_terms As List(Of String), ByVal mainpath As String, ByVal SubDir As Integer)
         clear()
-        Transfer_a_list_to_another_variable(Txt_File_Name, Startup.textall)
+        Transfer_a_list_to_another_variable(search_terms, Startup.textall)
         Transfer_a_list_to_another_variable(Update_Version.db_for_exception, Startup.Exception_all)
         getdirs(mainpath, SubDir)
         Update_Status_Bar("")

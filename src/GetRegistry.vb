@@ -25,9 +25,9 @@ Module GetRegistry
     ''' SearchType is converted to a string when passed on. For example, 13 becomes "13", which runs
     ''' both the key-name and value-data searches.
     ''' </summary>
-    Sub main(ByVal Txt_File_Name As List(Of String), ByVal key As Microsoft.Win32.RegistryKey, ByVal SearchType As Integer, ByVal SubDir As Integer)
+    Sub main(ByVal search_terms As List(Of String), ByVal key As Microsoft.Win32.RegistryKey, ByVal SearchType As Integer, ByVal SubDir As Integer)
         clear()
-        Transfer_a_list_to_another_variable(Txt_File_Name, Startup.textall)
+        Transfer_a_list_to_another_variable(search_terms, Startup.textall)
         SearchKey(key, SearchType, SubDir)
     End Sub
 
@@ -51,17 +51,17 @@ Module GetRegistry
         End If
         Update_Status_Bar(key.Name.ToString)
         Status_Count()
-        For Each txtbox As String In Startup.textall
+        For Each term As String In Startup.textall
             If SearchType.Contains("1") Then
-                Find_Key_Name(txtbox, key)
+                Find_Key_Name(term, key)
             End If
             If SearchType.Contains("2") Then
-                Find_Value_Name(txtbox, key)
+                Find_Value_Name(term, key)
             End If
             ' Search type "3" checks both named value data and the key's default value.
             If SearchType.Contains("3") Then
-                Find_Value_Data(txtbox, key)
-                Find_Key_Root(txtbox, key)
+                Find_Value_Data(term, key)
+                Find_Key_Root(term, key)
             End If
         Next
 

@@ -20,12 +20,9 @@ Module Get_System_Info
         '// Clear everything
         system_info_data_variable.Clear()
     End Sub
-    ''' <summary>
-    ''' d1 to d3 hold DisplayName, InstallDate and Publisher for the uninstall subkey being read.
-    ''' </summary>
-    Private d1 As String = Nothing
-    Private d2 As String = Nothing
-    Private d3 As String = Nothing
+    Private display_name As String = Nothing
+    Private install_date As String = Nothing
+    Private publisher As String = Nothing
 
 
     ''' <summary>
@@ -114,10 +111,10 @@ Module Get_System_Info
             subKey = key.OpenSubKey(strKeyName)
 
             '// Get information for a specific sub key value name
-            '// Reset d1-d3
-            d1 = Nothing
-            d2 = Nothing
-            d3 = Nothing
+            '// Reset display_name, install_date and publisher
+            display_name = Nothing
+            install_date = Nothing
+            publisher = Nothing
             ' Get each value name for a key to output
             Dim strValueName As String
             For Each strValueName In subKey.GetValueNames
@@ -127,7 +124,7 @@ Module Get_System_Info
                     the_data_tobe_check1 = subKey.GetValue(strValueName)
                     '// IF Data Not Equal to Nothing = Store
                     If Not the_data_tobe_check1 = Nothing Then
-                        d1 = CStr(the_data_tobe_check1)
+                        display_name = CStr(the_data_tobe_check1)
                     End If
                     '//Reset Variable
                     the_data_tobe_check1 = Nothing
@@ -139,10 +136,10 @@ Module Get_System_Info
                     the_data_tobe_check2 = subKey.GetValue(strValueName)
                     '// IF Data Not Equal to Nothing = Store
                     If Not the_data_tobe_check2 = Nothing Then
-                        d2 = CStr(the_data_tobe_check2)
+                        install_date = CStr(the_data_tobe_check2)
                     End If
                     '//Get InstallDate entry value and store into variable
-                    d2 = CStr(the_data_tobe_check2)
+                    install_date = CStr(the_data_tobe_check2)
                 End If
                 '///////////////////////////////////////////////////////////////////////////////////
                 If strValueName = "Publisher" Then
@@ -151,21 +148,21 @@ Module Get_System_Info
                     the_data_tobe_check3 = subKey.GetValue(strValueName)
                     '// IF Data Not Equal to Nothing = Store
                     If Not the_data_tobe_check3 = Nothing Then
-                        d3 = CStr(the_data_tobe_check3)
+                        publisher = CStr(the_data_tobe_check3)
                     End If
 
                     '//Get Publisher entry value and store into variable
-                    d3 = CStr(the_data_tobe_check3)
+                    publisher = CStr(the_data_tobe_check3)
                 End If
             Next  '//End of For Each strValueName In subKey.GetValueNames
 
             ' Subkeys without a DisplayName, such as updates or components, are left out of the
             ' list.
-            If Not d1 = Nothing Then
+            If Not display_name = Nothing Then
 
                 ' Line format is " - name - publisher - install date : subkey name"; a missing
                 ' publisher or date just leaves that field empty.
-                system_info_data_variable.Add((" - " & d1 & " - " & d3 & " - " & d2 & " : " & strKeyName.ToString))
+                system_info_data_variable.Add((" - " & display_name & " - " & publisher & " - " & install_date & " : " & strKeyName.ToString))
 
             End If
 

@@ -14,9 +14,9 @@ Module getfiledata
     Public file_Data_found_line As New List(Of String)
     Public file_Data_found_length As New List(Of String)
 
-    Sub main(ByVal Txt_File_Name As List(Of String), ByVal dirpath As String, ByVal SubDir As Integer)
+    Sub main(ByVal search_terms As List(Of String), ByVal dirpath As String, ByVal SubDir As Integer)
         clear()
-        Transfer_a_list_to_another_variable(Txt_File_Name, Startup.textall)
+        Transfer_a_list_to_another_variable(search_terms, Startup.textall)
         Transfer_a_list_to_another_variable(Update_Version.db_for_exception, Startup.Exception_all)
         If Startup.Custom_Find = Nothing Then
         Else
@@ -24,7 +24,7 @@ Module getfiledata
         End If
         ' The files in the root folder are read here, before its subfolders are walked.
         searchfile(dirpath)
-        get1(dirpath, SubDir)
+        getDirs_if_listable(dirpath, SubDir)
         Update_Status_Bar("")
     End Sub
 
@@ -42,7 +42,7 @@ Module getfiledata
     ''' <summary>
     ''' This only checks that dirpath can be listed. If it cannot, no subfolder is scanned.
     ''' </summary>
-    Private Sub get1(ByVal dirpath As String, ByVal SubDir As Integer)
+    Private Sub getDirs_if_listable(ByVal dirpath As String, ByVal SubDir As Integer)
         Dim value As Integer = 0
         Try
             For Each folder As String In Directory.GetDirectories(dirpath)
@@ -133,7 +133,7 @@ Module getfiledata
     ''' Overwrites the file with every occurrence of oldstring replaced. String.Replace is ordinal
     ''' and case-sensitive.
     ''' </summary>
-    Private Sub RP(ByVal fullname As String, ByVal oldstring As String, ByVal newstring As String)
+    Private Sub Replace_in_file(ByVal fullname As String, ByVal oldstring As String, ByVal newstring As String)
         My.Computer.FileSystem.WriteAllText(fullname, My.Computer.FileSystem.ReadAllText(fullname).Replace(oldstring, newstring), False)
     End Sub
 End Module
