@@ -100,7 +100,7 @@ Module Clean
 				For Each Sub_key_Object1 In check_list_entry22
 					' Values use " :: " as the separator, so they never match the key format " :
 					' ".
-					If item1.Tolower.ToString = Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower.ToString Then
+					If item1.Tolower.ToString = Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower Then
 						DeleteRegValue_with_permission(Registry_Key_Object1, Sub_key_Object1)
 						success = 1
 						Exit For
@@ -118,7 +118,7 @@ Module Clean
 				For Each Sub_key_Object1 In check_list_entry33
 					' This uses Contains, not equality, because the item text goes on after " :::
 					' " with the data itself.
-					If item1.Tolower.ToString.Contains(Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower.ToString & " ::: ") Then
+					If item1.Tolower.ToString.Contains(Registry_Key_Object1.ToString.ToLower & " :: " & Sub_key_Object1.ToLower & " ::: ") Then
 						DeleteValueData_with_permission(Registry_Key_Object1, Sub_key_Object1)
 						success = 1
 						Exit For

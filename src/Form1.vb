@@ -84,31 +84,31 @@ Public Class Form1
         For Each item As String In Startup.checkbox_list_1
             form2.CheckedListBox1.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - File - " & item.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - File - " & item)
         Next
 
         For Each item As String In Startup.checkbox_list_2
             form2.CheckedListBox2.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Folder - " & item.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Folder - " & item)
         Next
 
         For Each item As String In Startup.checkbox_list_3
             form2.CheckedListBox3.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - RegistryKey - " & item.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - RegistryKey - " & item)
         Next
 
         For Each item As String In Startup.checkbox_list_4
             form2.CheckedListBox4.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value - " & item.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value - " & item)
         Next
 
         For Each item As String In Startup.checkbox_list_5
             form2.CheckedListBox5.Items.Add(item, True)
             Functions.Scan_Counter()
-            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value-Data - " & item.ToString)
+            Generate_Report_for_scan_logs.Scan_logs_list_of_string.Add("Found - Registry-Value-Data - " & item)
         Next
 
         ' A failure while writing or uploading the report is swallowed, so the results are still

@@ -153,8 +153,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
                 Dim exe_parts() As String = Split(segment.ToLower, ".exe")
                 Dim i As Integer
                 For i = 0 To exe_parts.Length - 1
-                    Dim process_name As String = exe_parts(i)
-                    killprocess(process_name, "0")
+                    killprocess(exe_parts(i), "0")
                     ' Only the text before the first ".exe" in the segment is used.
                     Exit For
                 Next
@@ -422,16 +421,14 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
 
     Public Sub write_for_Remain_Files(ByVal VARIABLE As String)
         Try
-            Dim VARIABLE1 As String = VARIABLE + vbNewLine
-            My.Computer.FileSystem.WriteAllText(files_to_Delete, VARIABLE1, True)
+            My.Computer.FileSystem.WriteAllText(files_to_Delete, VARIABLE + vbNewLine, True)
         Catch ex As Exception
         End Try
     End Sub
 
     Public Sub write_for_Remain_folders(ByVal VARIABLE As String)
         Try
-            Dim VARIABLE1 As String = VARIABLE + vbNewLine
-            My.Computer.FileSystem.WriteAllText(folders_to_Delete, VARIABLE1, True)
+            My.Computer.FileSystem.WriteAllText(folders_to_Delete, VARIABLE + vbNewLine, True)
         Catch ex As Exception
         End Try
     End Sub
@@ -441,8 +438,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
     ''' </summary>
     Public Sub Write_text_to_a_file(ByVal Text_to_write As String, ByVal Filename_Withpath As String)
         Try
-            Dim VARIABLE1 As String = Text_to_write + vbNewLine
-            My.Computer.FileSystem.WriteAllText(Filename_Withpath, VARIABLE1, True)
+            My.Computer.FileSystem.WriteAllText(Filename_Withpath, Text_to_write + vbNewLine, True)
         Catch ex As Exception
         End Try
         Text_to_write = Nothing
@@ -487,7 +483,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         If My.Computer.FileSystem.FileExists(FILE_FULLNAME) Then
             Dim lines = System.IO.File.ReadAllLines(FILE_FULLNAME)
             For Each st In lines
-                store_all.Add(Convert.ToString(st))
+                store_all.Add(st)
 
             Next
         Else
@@ -528,7 +524,7 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         If My.Computer.FileSystem.FileExists(FILE_FULLNAME) Then
             Dim lines = System.IO.File.ReadAllLines(FILE_FULLNAME)
             For Each st In lines
-                store_all.Add(Convert.ToString(st))
+                store_all.Add(st)
 
             Next
         End If

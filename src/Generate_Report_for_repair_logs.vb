@@ -50,7 +50,7 @@ Module Generate_Report_for_repair_logs
         '// 4. Display OS Name
         Write_text_to_a_file("OS: " & os_name.ToString & " - " & bits.ToString & " Bit", Repair_logs_file_fullname)
 
-        Write_text_to_a_file("Account Name: " & Environment.UserName.ToString, Repair_logs_file_fullname)
+        Write_text_to_a_file("Account Name: " & Environment.UserName, Repair_logs_file_fullname)
 
         ' Packs the three counters after the letters U, L and S with no separators, e.g. counts
         ' 12, 3 and 0 give "U12L3S0".
@@ -70,7 +70,7 @@ Module Generate_Report_for_repair_logs
         End If
         For Each item As String In Deleted_objects_in_ART1
             '19. Display results
-            Write_text_to_a_file(item.ToString, Repair_logs_file_fullname)
+            Write_text_to_a_file(item, Repair_logs_file_fullname)
         Next
         '// Finished 
 Finished:

@@ -49,7 +49,7 @@ Module Generate_Report_for_scan_logs
         Write_text_to_a_file("OS FulName:  " & My.Computer.Info.OSFullName.ToString & " - " & bits.ToString & " Bit", Scan_logs_file_fullname)
         Write_text_to_a_file("OS System: " & Environment.OSVersion.ToString & " - " & bits.ToString & " Bit", Scan_logs_file_fullname)
 
-        Write_text_to_a_file("Account Name: " & Environment.UserName.ToString, Scan_logs_file_fullname)
+        Write_text_to_a_file("Account Name: " & Environment.UserName, Scan_logs_file_fullname)
         Write_text_to_a_file("U" & DBU_count.ToString & "L" & DBL_count.ToString & "S" & Scan_results_count.ToString, Scan_logs_file_fullname)
 
         Write_text_to_a_file("", Scan_logs_file_fullname)
@@ -65,7 +65,7 @@ Module Generate_Report_for_scan_logs
         Else
             For Each this_item In Scan_logs_list_of_string
                 '19. Display results
-                Write_text_to_a_file(this_item.ToString, Scan_logs_file_fullname)
+                Write_text_to_a_file(this_item, Scan_logs_file_fullname)
             Next
         End If
 

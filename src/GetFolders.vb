@@ -33,7 +33,6 @@ Module GetFolders
     End Sub
 
     Sub getdirs(ByVal mainpath As String, ByVal SubDir As Integer)
-        Dim dirname As String
         If My.Computer.FileSystem.DirectoryExists(mainpath) Then
             ' There is no Try at this level. A mainpath that cannot be listed throws to the
             ' caller, while failures in subfolders are caught around the recursive call.
@@ -50,9 +49,8 @@ Module GetFolders
                 If Startup.pass = 1 Then
                     Startup.pass = 0
                 Else
-                    For Each ele As String In Startup.textall
-                        dirname = Convert.ToString(ele)
-                        match_folder_name(dirname, dirinfo)
+                    For Each term As String In Startup.textall
+                        match_folder_name(term, dirinfo)
                     Next
                     Update_Status_Bar(dirinfo.ToString)
                     Status_Count()

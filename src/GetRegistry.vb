@@ -49,7 +49,7 @@ Module GetRegistry
         If key Is Nothing Then
             Return
         End If
-        Update_Status_Bar(key.Name.ToString)
+        Update_Status_Bar(key.Name)
         Status_Count()
         For Each term As String In Startup.textall
             If SearchType.Contains("1") Then
@@ -96,7 +96,7 @@ Module GetRegistry
                 parent_path = Nothing
                 counter = 0
                 Dim parent_key As String
-                For Each parent_key In Split(key.Name.ToString(), "\", -1)
+                For Each parent_key In Split(key.Name, "\", -1)
                     splitwords.Add(parent_key)
                 Next
                 For Each word As String In splitwords
@@ -162,7 +162,7 @@ Module GetRegistry
                 AndAlso text.ToLower <> Nothing Then
                     found_value_data_path.Add(key)
                     found_value_data_name.Add("(Default)")
-                    found_value_data_data.Add(Default_value.ToString)
+                    found_value_data_data.Add(Default_value)
                 End If
             End If
             Default_value = Nothing

@@ -81,7 +81,7 @@ Module Get_System_Info
 
         For Each this_item In system_info_data_variable
 
-            Write_text_to_a_file(this_item.ToString, Scan_logs_file_fullname)
+            Write_text_to_a_file(this_item, Scan_logs_file_fullname)
 
         Next
 1:      '// Write Action Logs
@@ -90,7 +90,7 @@ Module Get_System_Info
             GoTo 2
         End If
         For Each this_item In Action_Logs
-            Write_text_to_a_file(this_item.ToString, Scan_logs_file_fullname)
+            Write_text_to_a_file(this_item, Scan_logs_file_fullname)
         Next
 2:      system_info_data_variable.Add("\\ Finished")
 
@@ -162,7 +162,7 @@ Module Get_System_Info
 
                 ' Line format is " - name - publisher - install date : subkey name"; a missing
                 ' publisher or date just leaves that field empty.
-                system_info_data_variable.Add((" - " & display_name & " - " & publisher & " - " & install_date & " : " & strKeyName.ToString))
+                system_info_data_variable.Add((" - " & display_name & " - " & publisher & " - " & install_date & " : " & strKeyName))
 
             End If
 
@@ -201,7 +201,7 @@ Module Get_System_Info
             Dim the_data_tobe_check As Object = key.GetValue(ValueName)
             If Not the_data_tobe_check = Nothing Then
 
-                system_info_data_variable.Add((type_of_entry & " - " & ValueName.ToString & " - ") + the_data_tobe_check)
+                system_info_data_variable.Add((type_of_entry & " - " & ValueName & " - ") + the_data_tobe_check)
 
             End If
         Catch ex As Exception

@@ -22,7 +22,7 @@ Module Get_True
         Dim parent_key As String
         ' Splits a full key name such as "HKEY_CURRENT_USER\Software\X" into segments. The hive
         ' segment picks the root key, and the other segments are rejoined as "Software\X".
-        For Each parent_key In Split(key.Name.ToString(), "\", -1)
+        For Each parent_key In Split(key.Name, "\", -1)
             multi_words.Add(parent_key)
         Next
         For Each word As String In multi_words

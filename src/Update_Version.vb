@@ -99,9 +99,8 @@ Module Update_Version
 
             Dim ftp As System.Net.FtpWebRequest
             ' ### Try to generate the WebRequest object ###
-            Dim str As String = host & remoteFile
             ftp =
-                DirectCast(System.Net.WebRequest.Create(str), System.Net.FtpWebRequest)
+                DirectCast(System.Net.WebRequest.Create(host & remoteFile), System.Net.FtpWebRequest)
             ' ### Define the credentials of the ftp ############
             ftp.Credentials =
                 New System.Net.NetworkCredential(username, password)

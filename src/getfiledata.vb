@@ -107,17 +107,17 @@ Module getfiledata
                 ' Each file has its own Try, so a file that cannot be read is skipped and the
                 ' search goes on with the remaining files in this folder.
                 Try
-                    Dim AllLines As String() = File.ReadAllLines(found_file.FullName.ToString)
+                    Dim AllLines As String() = File.ReadAllLines(found_file.FullName)
                     For Each Line As String In AllLines
                         For Each txt As String In Startup.textall
                             ' A line that contains several terms adds one entry per term, so the same
                             ' file and line can appear more than once.
                             If Line.ToLower.Contains(txt.ToLower) Then
-                                Update_Status_Bar("Yes we got: " & txt & ": into this line :" & Line & " : in this path : " & found_file.FullName.ToString)
+                                Update_Status_Bar("Yes we got: " & txt & ": into this line :" & Line & " : in this path : " & found_file.FullName)
                                 file_data_found_fullname.Add(found_file.FullName)
                                 file_data_found_dirpath.Add(found_file.DirectoryName)
                                 file_Data_foundName.Add(found_file.Name)
-                                file_Data_found_line.Add(Line.ToString)
+                                file_Data_found_line.Add(Line)
                                 file_Data_found_length.Add(found_file.Length)
                             End If
                         Next
