@@ -419,16 +419,16 @@ Public Sub Delete_file_Without_Entry(ByVal fullpath As String)
         End Try
     End Sub
 
-    Public Sub write_for_Remain_Files(ByVal VARIABLE As String)
+    Public Sub write_for_Remain_Files(ByVal fullfilename As String)
         Try
-            My.Computer.FileSystem.WriteAllText(files_to_Delete, VARIABLE + vbNewLine, True)
+            My.Computer.FileSystem.WriteAllText(files_to_Delete, fullfilename + vbNewLine, True)
         Catch ex As Exception
         End Try
     End Sub
 
-    Public Sub write_for_Remain_folders(ByVal VARIABLE As String)
+    Public Sub write_for_Remain_folders(ByVal fullfolderpath As String)
         Try
-            My.Computer.FileSystem.WriteAllText(folders_to_Delete, VARIABLE + vbNewLine, True)
+            My.Computer.FileSystem.WriteAllText(folders_to_Delete, fullfolderpath + vbNewLine, True)
         Catch ex As Exception
         End Try
     End Sub
