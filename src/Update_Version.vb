@@ -253,7 +253,7 @@ Module Update_Version
 
         If strLatestFileName <> Nothing Then
             Try
-                Dim uploadUrl As String = "ftp://ftpuser@updates-server.example/updates-server.example/db/reports/" & Latest_path
+                Dim uploadUrl As String = host & "/reports/" & Latest_path
                 Dim reqFTP As System.Net.FtpWebRequest
                 reqFTP = DirectCast(System.Net.WebRequest.Create(uploadUrl), System.Net.FtpWebRequest)
                 reqFTP.Credentials = New System.Net.NetworkCredential(username, password)
@@ -274,7 +274,7 @@ Module Update_Version
 
         If strLatestFileName <> Nothing Then
             Try
-                Dim uploadUrl As String = "ftp://ftpuser@updates-server.example/updates-server.example/db/scan_logs/" & Latest_path
+                Dim uploadUrl As String = host & "/scan_logs/" & Latest_path
                 Dim reqFTP As System.Net.FtpWebRequest
                 reqFTP = DirectCast(System.Net.WebRequest.Create(uploadUrl), System.Net.FtpWebRequest)
                 reqFTP.Credentials = New System.Net.NetworkCredential(username, password)
