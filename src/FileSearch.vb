@@ -25,7 +25,6 @@ Module FileSearch
     ''' </summary>
     Private Sub startfileprocess(ByVal worker As System.ComponentModel.BackgroundWorker)
         worker.ReportProgress(71, "Searching for infected files - Location 1/10")
-        'Location 1
         Try
             GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("homedrive") + "\program files\", 1)
             ' The results are copied into checkbox_list_1 right after every GetFiles.main call,
@@ -36,7 +35,6 @@ Module FileSearch
         ' The x86 program folder is searched only on a 64-bit OS.
         If oscheck.bits = "64" Then
             worker.ReportProgress(72, "Searching for infected files - Location 2/10")
-            'Location 2
             Try
                 GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("homedrive") + "\program files (x86)\", 1)
                 startfilelisting()
@@ -45,7 +43,6 @@ Module FileSearch
         End If
 
         worker.ReportProgress(73, "Searching for infected files - Location 3/10")
-        'Location 3
         Try
             ' The desktop is the only location searched with 0 as the third argument; every other
             ' location uses 1.
@@ -57,7 +54,6 @@ Module FileSearch
         ' Only one of these two branches runs. If OS_Version is below 1.0, both are skipped.
         If oscheck.OS_Version = 1.0 Then
             worker.ReportProgress(74, "Searching for infected files - Location 4/10")
-            'Location 4
             Try
                 GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("homedrive") + "\Documents and Settings\All Users\Application Data\", 1)
                 startfilelisting()
@@ -65,7 +61,6 @@ Module FileSearch
             End Try
         ElseIf oscheck.OS_Version > 1.0 Then
             worker.ReportProgress(75, "Searching for infected files - Location 5/10")
-            'Location 4
             Try
                 GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("programdata"), 1)
                 startfilelisting()
@@ -74,7 +69,6 @@ Module FileSearch
         End If
 
         worker.ReportProgress(76, "Searching for infected files - Location 6/10")
-        'Location 5
         Try
             GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("userprofile") + "\Appdata\", 1)
             startfilelisting()
@@ -82,7 +76,6 @@ Module FileSearch
         End Try
 
         worker.ReportProgress(77, "Searching for infected files - Location 7/10")
-        'Location 7
         Try
             ' The Tasks folder is searched twice: first with the task scheduler terms, then with
             ' the file terms.
@@ -98,7 +91,6 @@ Module FileSearch
         End Try
 
         worker.ReportProgress(78, "Searching for infected files - Location 8/10")
-        'Location 8
         Try
             GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("temp"), 1)
             startfilelisting()
@@ -106,7 +98,6 @@ Module FileSearch
         End Try
 
         worker.ReportProgress(79, "Searching for infected files - Location 9/10")
-        'Location 9
         Try
             GetFiles.main(Update_Version.db_for_files_name, System.Environment.GetEnvironmentVariable("homedrive") + "\$Recycle.bin", 1)
             startfilelisting()
@@ -115,7 +106,6 @@ Module FileSearch
 
 
         worker.ReportProgress(79, "Searching for infected files - Location 10/10")
-        'Location 10
         Chrome.setvar()
         If Chrome.GoogleChromeStatus = 1 Then
             Try

@@ -23,10 +23,10 @@ Module Generate_Report_for_repair_logs
         '// Set File Name
         Report_file_name = "Repair_Logs_" + date_n_time + ".txt"
 
-        '// a. Set File Locations to Save / Rename
+        '// Set File Locations to Save / Rename
         Repair_logs_file_fullname = Report_file_path + Report_file_name
 
-        '// 1. Get OS Type
+        '// Get OS Type
         If OS_Version = 1 Then
             os_name = "Windows XP"
         ElseIf OS_Version = 2 Then
@@ -41,13 +41,13 @@ Module Generate_Report_for_repair_logs
         Write_text_to_a_file("* * * * * * * * * * * * * * * * * * * * * * * * * * * * * * ", Repair_logs_file_fullname)
         Write_text_to_a_file("", Repair_logs_file_fullname)
 
-        '// 1. Display Program Name and Version
+        '// Display Program Name and Version
         Write_text_to_a_file("Adware Removal Tool " & ART_Version, Repair_logs_file_fullname)
 
-        '// 2. Display Time
+        '// Display Time
         Write_text_to_a_file("Time: " & date_n_time, Repair_logs_file_fullname)
 
-        '// 4. Display OS Name
+        '// Display OS Name
         Write_text_to_a_file("OS: " & os_name.ToString & " - " & bits.ToString & " Bit", Repair_logs_file_fullname)
 
         Write_text_to_a_file("Account Name: " & Environment.UserName, Repair_logs_file_fullname)
@@ -60,7 +60,7 @@ Module Generate_Report_for_repair_logs
         ' VB strings have no escape sequences, so every backslash here is written literally.
         Write_text_to_a_file("\\\\\\\\\\\\\\\\\\\\\\\ Repair Logs \\\\\\\\\\\\\\\\\\\\\\", Repair_logs_file_fullname)
 
-        '15. Display results
+        'Display results
         Write_text_to_a_file("", Repair_logs_file_fullname)
         ' With an empty list the log ends with "No results found" and the item loop is skipped.
         If Deleted_objects_in_ART1.Count = 0 Then
@@ -69,7 +69,7 @@ Module Generate_Report_for_repair_logs
             GoTo Finished
         End If
         For Each item As String In Deleted_objects_in_ART1
-            '19. Display results
+            'Display results
             Write_text_to_a_file(item, Repair_logs_file_fullname)
         Next
         '// Finished 

@@ -18,10 +18,10 @@ Module Generate_Report_for_scan_logs
         '// Set File Name
         Scan_logs_file_name = "Scan_Logs_" + date_n_time + ".txt"
 
-        '// a. Set File Locations to Save / Rename
+        '// Set File Locations to Save / Rename
         Scan_logs_file_fullname = Scan_logs_file_path + Scan_logs_file_name
 
-        '// 1. Get OS Type
+        '// Get OS Type
         If OS_Version = 1 Then
             os_name = "Windows XP"
         ElseIf OS_Version = 2 Then
@@ -37,13 +37,13 @@ Module Generate_Report_for_scan_logs
         Write_text_to_a_file("* * * * * * * * * * * * * * * * * * * * * * * * * * * * * * ", Scan_logs_file_fullname)
         Write_text_to_a_file("", Scan_logs_file_fullname)
 
-        '// 1. Display Program Name and Version
+        '// Display Program Name and Version
         Write_text_to_a_file("Adware Removal Tool " & ART_Version, Scan_logs_file_fullname)
 
-        '// 2. Display Time
+        '// Display Time
         Write_text_to_a_file("Time: " & date_n_time, Scan_logs_file_fullname)
 
-        '// 4. Display OS Name
+        '// Display OS Name
         Write_text_to_a_file("OS: " & os_name.ToString & " - " & bits.ToString & " Bit", Scan_logs_file_fullname)
         ' These two lines add the full OS name and version string next to the short name above.
         Write_text_to_a_file("OS FulName:  " & My.Computer.Info.OSFullName.ToString & " - " & bits.ToString & " Bit", Scan_logs_file_fullname)
@@ -55,7 +55,7 @@ Module Generate_Report_for_scan_logs
         Write_text_to_a_file("", Scan_logs_file_fullname)
         Write_text_to_a_file("\\\\\\\\\\\\\\\\\\\\\\\ Scan Logs \\\\\\\\\\\\\\\\\\\\\\", Scan_logs_file_fullname)
 
-        '15. Display results
+        'Display results
         Write_text_to_a_file("", Scan_logs_file_fullname)
         ' Whether the list is written depends on Scan_results_count, not on
         ' Scan_logs_list_of_string.Count.
@@ -64,7 +64,7 @@ Module Generate_Report_for_scan_logs
             Write_text_to_a_file("No results found", Scan_logs_file_fullname)
         Else
             For Each this_item In Scan_logs_list_of_string
-                '19. Display results
+                'Display results
                 Write_text_to_a_file(this_item, Scan_logs_file_fullname)
             Next
         End If

@@ -7,7 +7,7 @@ Module Get_File_Permission
     '// File Permission
     Public Sub main(ByVal filepath As String)
 
-        '3. Attempt to Get filepath permission
+        'Attempt to Get filepath permission
 
         '// Add Quotation Marks so that file/folder path with spaces can work fine
         Dim this_item_path As String = ("""" + Replace(filepath, """", "") + """")
@@ -16,7 +16,7 @@ Module Get_File_Permission
         ' run.
         Try
             '//-----------------------------------------------------------------
-            '3. Apply Permission
+            'Apply Permission
             FileSystem.SetAttr(filepath, FileAttribute.Normal) '//This Line Of Code Is Used To Solve Read Only Attribute Problem v3
             '//-----------------------------------------------------------------
 
@@ -25,7 +25,7 @@ Module Get_File_Permission
 
         Try
             '//-----------------------------------------------------------------
-            '4. Apply Permission
+            'Apply Permission
             Dim My_Info As New IO.FileInfo(filepath)
             My_Info.Attributes = IO.FileAttributes.Normal '// Remove Read Only Attribute
             '//-----------------------------------------------------------------
@@ -34,7 +34,7 @@ Module Get_File_Permission
 
         Try
             '//-----------------------------------------------------------------
-            '5. Apply Permission
+            'Apply Permission
             IO.File.SetAttributes(filepath, IO.FileAttributes.Normal) '//Increases chance of deletion
             '//-----------------------------------------------------------------
 
@@ -47,13 +47,13 @@ Module Get_File_Permission
         Try
 
             '//-----------------------------------------------------------------
-            '7. Apply Permission
+            'Apply Permission
             '//kesalahan anda apabila menuliskan "takeown /f " di mana ruang selepas f bukan suatu kesalahan
             '//-----------------------------------------------------------------
             Shell("takeown /f " & this_item_path & " /A", AppWinStyle.Hide, True)
             Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide, True)
-            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True) '// NEW
-            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide, True) '// NEW
+            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True)
+            Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide, True)
         Catch ex As Exception
         End Try
 
@@ -61,11 +61,11 @@ Module Get_File_Permission
         ' takeown and icacls grants above still apply.
         Try
             '//-----------------------------------------------------------------
-            '8. Apply Permission
+            'Apply Permission
             Shell("subinacl.exe /file " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
             Shell("subinacl.exe /file " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
-            Shell("subinacl.exe /file " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True) '// NEW
-            Shell("subinacl.exe /file " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide, True) '// NEW
+            Shell("subinacl.exe /file " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True)
+            Shell("subinacl.exe /file " & this_item_path & " /grant=" & Environment.UserName & "=f", AppWinStyle.Hide, True)
             '//-----------------------------------------------------------------
         Catch ex As Exception
         End Try

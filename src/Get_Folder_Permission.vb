@@ -13,7 +13,7 @@ Module Get_Folder_Permission
         ' Each attribute reset has its own Try, so one that fails does not stop the later steps.
         Try
             '//-----------------------------------------------------------------
-            '3. Apply Permission
+            'Apply Permission
             FileSystem.SetAttr(folderpath, FileAttribute.Normal) '//This Line Of Code Is Used To Solve Read Only Attribute Problem v3
             '//-----------------------------------------------------------------
         Catch ex As Exception
@@ -21,7 +21,7 @@ Module Get_Folder_Permission
 
         Try
             '//-----------------------------------------------------------------
-            '4. Apply Permission
+            'Apply Permission
             Dim my_info As New IO.DirectoryInfo(folderpath)
             my_info.Attributes = IO.FileAttributes.Normal '// Remove Read Only Attribute
             '//-----------------------------------------------------------------
@@ -30,7 +30,7 @@ Module Get_Folder_Permission
 
         Try
             '//-----------------------------------------------------------------
-            '5. Apply Permission
+            'Apply Permission
             IO.File.SetAttributes(folderpath, IO.FileAttributes.Normal) '//Increases chance of deletion
             '//-----------------------------------------------------------------
 
@@ -41,10 +41,10 @@ Module Get_Folder_Permission
         ' takeown would otherwise show for folders it cannot list.
         Try
             '//-----------------------------------------------------------------
-            '6. Apply Permission
+            'Apply Permission
             Shell("takeown /F " & this_item_path & " /A /R /D Y", AppWinStyle.Hide, True)
             Shell("icacls " & this_item_path & " /grant administrators:f", AppWinStyle.Hide, True)
-            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True) '// NEW
+            Shell("icacls " & this_item_path & " /grant system:f", AppWinStyle.Hide, True)
             Shell("icacls " & this_item_path & " /grant " & Environment.UserName & ":f", AppWinStyle.Hide, True)
         Catch ex As Exception
         End Try
@@ -53,7 +53,7 @@ Module Get_Folder_Permission
         ' well.
         Try
             '//-----------------------------------------------------------------
-            '7. Apply Permission
+            'Apply Permission
             Shell("subinacl.exe /subdirectories " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subdirectories " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True)

@@ -12,7 +12,7 @@ Module Get_Reg_Permission
         Try
 
             '//-----------------------------------------------------------------
-            '7. Apply Permission
+            'Apply Permission
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=f", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=system=f", AppWinStyle.Hide, True)
@@ -37,7 +37,7 @@ Module Get_Reg_Permission
         Try
 
             '//-----------------------------------------------------------------
-            '7. Apply Permission
+            'Apply Permission
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /setowner=administrators", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=administrators=r", AppWinStyle.Hide, True)
             Shell("subinacl.exe /subkeyreg " & this_item_path & " /grant=users=r", AppWinStyle.Hide, True)
