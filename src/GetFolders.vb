@@ -66,14 +66,14 @@ Module GetFolders
         End If
     End Sub
 
-    Private Sub match_folder_name(ByVal dirname As String, ByVal dirInfo As DirectoryInfo)
+    Private Sub match_folder_name(ByVal term As String, ByVal dirInfo As DirectoryInfo)
         Try
             If My.Computer.FileSystem.DirectoryExists(dirInfo.FullName) = True Then
                 ' Only the folder's own name is compared, ignoring case. The term "temp" matches
                 ' "MyTemp" but not a child of "Temp".
-                If dirInfo.Name.ToLower.IndexOf(dirname.ToLower) > -1 _
-                AndAlso dirname.ToLower <> " " _
-                AndAlso dirname.ToLower <> Nothing Then
+                If dirInfo.Name.ToLower.IndexOf(term.ToLower) > -1 _
+                AndAlso term.ToLower <> " " _
+                AndAlso term.ToLower <> Nothing Then
                     dirfoundfullname.Add(dirInfo.FullName)
                     dirfoundName.Add(dirInfo.Name)
                 End If
